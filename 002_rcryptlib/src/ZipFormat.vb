@@ -1,0 +1,29 @@
+Imports Microsoft.VisualBasic.CompilerServices
+
+Public Class ZipFormat
+
+	Public Const シグネチャ長 As Integer = 4
+	Public Shared シグネチャ As System.Collections.ObjectModel.ReadOnlyCollection(Of Byte) =
+		Array.AsReadOnly(
+			New Byte() {
+				&H50, &H4B, &H3, &H4
+			})
+
+	''' <summary>
+	''' Returns False only for a path that is not an existing file. A shorter file makes ReadExactly
+	''' throw EndOfStreamException.
+	''' </summary>
+	Public Shared Function シグネチャは正しいか(対象 As String) As Boolean
+		If IO.File.Exists(対象) Then
+			Using f As New IO.FileStream(対象, IO.FileMode.Open, IO.FileAccess.Read)
+				' b(3) declares indices 0 to 3, which is four bytes and matches シグネチャ長.
+				Dim b(3) As Byte
+				f.ReadExactly(b, 0, シグネチャ長)
+				Return b.SequenceEqual(シグネチャ)
+			End Using
+		Else
+			Return False
+		End If
+	End Function
+
+End Class
