@@ -154,21 +154,22 @@ Public Class 圧縮展開クラス
 				Throw New Exception($"{対象.Quoted} が存在しません。")
 		End Select
 		Dim 処理の基点 = Path.GetDirectoryName(対象)
+		Dim 検索範囲 = If(Directory.Exists(対象), SearchOption.AllDirectories, SearchOption.TopDirectoryOnly)
 		Using zf = ZipFile.Open(出力ファイル名, ZipArchiveMode.Create)
 			' 空のフォルダーもリスト
-			For Each 現在のフォルダー名 In Directory.EnumerateDirectories(フォルダー名, ワイルドカード, SearchOption.AllDirectories)
+			For Each 現在のフォルダー名 In Directory.EnumerateDirectories(フォルダー名, ワイルドカード, 検索範囲)
 				Dim 現在のzipエントリー名 = Path.GetRelativePath(処理の基点, 現在のフォルダー名).Replace(Path.DirectorySeparatorChar, "/"c) & "/"
 				zf.CreateEntry(現在のzipエントリー名).LastWriteTime = File.GetLastWriteTime(現在のフォルダー名)
 			Next
 
 			Dim 全体のバイト数 As Long = 0
-			For Each 現在のファイル名 In Directory.EnumerateFiles(フォルダー名, ワイルドカード, SearchOption.AllDirectories)
+			For Each 現在のファイル名 In Directory.EnumerateFiles(フォルダー名, ワイルドカード, 検索範囲)
 				Dim fi As New FileInfo(現在のファイル名)
 				全体のバイト数 += fi.Length
 			Next
 			Dim 現在のバイト数 As Long = 0
 			Dim 現在の進捗率 As Integer = 0
-			For Each 現在のファイル名 In Directory.EnumerateFiles(フォルダー名, ワイルドカード, SearchOption.AllDirectories)
+			For Each 現在のファイル名 In Directory.EnumerateFiles(フォルダー名, ワイルドカード, 検索範囲)
 				Dim 現在のzipエントリー名 = Path.GetRelativePath(処理の基点, 現在のファイル名).Replace(Path.DirectorySeparatorChar, "/"c)
 				Dim ze = zf.CreateEntry(現在のzipエントリー名, 設定クラス.データ.圧縮レベル)
 				ze.LastWriteTime = File.GetLastWriteTime(現在のファイル名)
@@ -278,6 +279,7 @@ Public Class 実行クラス
 	''' <param name="報告する">進行状況の報告に用いるデリゲート</param>
 	''' <returns>処理が終了したらmessageを返す</returns>
 	Public Shared Async Function 圧縮して暗号化する(対象 As String, パスワード As String, 報告する As 報告するデリゲート) As Task(Of String)
+		対象 = 対象.TrimEnd(Path.DirectorySeparatorChar)
 		Dim 現在のファイル名 As String = Nothing
 
 		Select Case 設定クラス.データ.作業フォルダーの場所
@@ -361,7 +363,7 @@ Public Class 暗号復号クラス
 	''' <param name="パスワード">暗号化に使用するパスワード</param>
 	''' <param name="報告する">進行状況の報告に使用するデリゲート</param>
 	Public Shared Sub 暗号化する(入力ファイル名 As String, 出力ファイル名 As String, パスワード As String, 報告する As 報告するデリゲート)
-		If Not zip.シグネチャは正しいか(入力ファイル名) Then
+		If Not ZipFormat.シグネチャは正しいか(入力ファイル名) Then
 			Throw New Exception($"{Path.GetFileName(入力ファイル名).Quoted} は正しいzipファイルではありません。{vbCrLf}シグネチャが不正です。")
 		End If
 		Dim key = New 鍵クラス(パスワード)
@@ -410,7 +412,9 @@ Public Class 暗号復号クラス
 			Using fs_in = New FileStream(入力ファイル名, FileMode.Open, FileAccess.Read)
 				Using fs_out = New FileStream(出力ファイル名, FileMode.Create, FileAccess.Write)
 					Using decrypt = tfp.CreateDecryptor()
-						Using cs = New CryptoStream(fs_in, decrypt, CryptoStreamMode.Read)
+						' Not disposed: under Mono, disposing a read stream that stopped early decrypts the held-back
+						' block and throws, which would hide the exceptions below. fs_in and decrypt have their Using.
+						Dim cs = New CryptoStream(fs_in, decrypt, CryptoStreamMode.Read)
 							Try
 								Dim buffer(1023) As Byte
 								Dim bytea As Integer
@@ -418,12 +422,14 @@ Public Class 暗号復号クラス
 								Dim 進捗率 As Integer = 0
 								Dim シグネチャオフセット = 0
 								Do
-									bytea = cs.Read(buffer, 0, buffer.Length)
+									' The first read asks for the signature alone: Mono's CryptoStream reads a small file to
+									' its end, padding included, in one call, which would show a wrong key as damage.
+									bytea = cs.Read(buffer, 0, If(シグネチャオフセット < 4, 4, buffer.Length))
 									If bytea = 0 Then Exit Do
 									If シグネチャオフセット < 4 Then
 										Dim バイト数 = Math.Min(bytea, 4 - シグネチャオフセット)
 										For i = 0 To バイト数 - 1
-											If buffer(i) <> zip.シグネチャ(シグネチャオフセット) Then
+											If buffer(i) <> ZipFormat.シグネチャ(シグネチャオフセット) Then
 												Throw New キーが違う例外("パスワードまたはシークレットソルトが違います。")
 											End If
 											シグネチャオフセット += 1
@@ -440,7 +446,6 @@ Public Class 暗号復号クラス
 							Catch ex As CryptographicException
 								Throw New ファイルが破損している例外($"ファイル {Path.GetFileName(入力ファイル名).Quoted} が破損しています。{vbCrLf}{ex.Message}")
 							End Try
-						End Using
 					End Using
 				End Using
 			End Using

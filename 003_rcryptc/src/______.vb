@@ -38,7 +38,7 @@ Friend Class メインクラス
                 ' block.
                 Dim 対象 = Path.Combine(Directory.GetCurrentDirectory(), If(引数.Length > 1, 引数(1), ""))
                 Select Case 実行
-                    Case 実行クラス.区分型.対象外
+                    Case 実行クラス.区分型.無効
                         Console.WriteLine(対象.Quoted() & " は暗号化・復号化の対象ではありません。")
                         Return
                     Case 実行クラス.区分型.暗号化
