@@ -2,8 +2,6 @@ Imports System.IO
 Imports rcryptc
 Imports Xunit
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Class rcryptcTests
 
 	Private ReadOnly 作業 As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName

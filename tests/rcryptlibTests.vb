@@ -3,6 +3,8 @@ Imports System.IO.Compression
 Imports rcryptlib
 Imports Xunit
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class rcryptlibTests
 
 	Private ReadOnly 作業 As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName

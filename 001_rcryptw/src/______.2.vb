@@ -19,7 +19,7 @@ Public Class 作業フォーム
     End Sub
 
     Public Sub 環境設定を適用する()
-        txtシークレットソルト.Text = 設定クラス.データ.シークレットソルト
+        txtシークレットソルト.Text = rcryptlib.設定クラス.データ.シークレットソルト
         ' Refreshes the execute control against the current target after the salt is reapplied.
         ctl実行.更新する(txt対象.Text)
     End Sub

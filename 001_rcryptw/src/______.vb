@@ -30,7 +30,9 @@ Public Class メインクラス
 
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
+#If NET Then
         Application.SetHighDpiMode(HighDpiMode.PerMonitorV2)
+#End If
 
         rcryptlib.設定クラス.ロードする()
         設定クラス.ロードする()
@@ -57,13 +59,13 @@ Public Class メインクラス
         Application.Exit()
     End Sub
 
-    Const WM_COPYDATA As Integer = 74
+    Friend Const WM_COPYDATA As Integer = 74
 
     ''' <summary>
     ''' Field order must match the native COPYDATASTRUCT.
     ''' </summary>
     <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
-    Private Structure COPYDATASTRUCT
+    Friend Structure COPYDATASTRUCT
         Public dwData As IntPtr
         Public cbData As Integer
         Public lpData As IntPtr

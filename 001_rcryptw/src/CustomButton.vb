@@ -1,0 +1,3 @@
+Public Class CustomButton
+	Inherits Button
+End Class

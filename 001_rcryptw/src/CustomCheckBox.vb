@@ -1,0 +1,3 @@
+Public Class CustomCheckBox
+	Inherits CheckBox
+End Class

@@ -1,0 +1,81 @@
+Imports System.Runtime.InteropServices
+
+Public Class CustomForm
+	Inherits Form
+
+	Private _位置とサイズを保存するか As Boolean
+
+	''' <summary>
+	''' True makes the form take back the Size, Location and WindowState that 設定クラス.データ keeps
+	''' under its Name (e.g. 作業フォーム_Size) at once, and store them when it closes. The designer
+	''' sets this after Name, so the form is in place before 作業フォーム管理クラス cascades it.
+	''' </summary>
+	Public Property 位置とサイズを保存するか As Boolean
+		Get
+			Return _位置とサイズを保存するか
+		End Get
+		Set(value As Boolean)
+			_位置とサイズを保存するか = value
+			If value = False Then Return
+			' (-1, -1) means nothing is stored yet.
+			Dim サイズ As Size = 設定値(Of Size)("_Size")
+			Dim 位置 As Point = 設定値(Of Point)("_Location")
+			If サイズ <> New Size(-1, -1) Then Size = サイズ
+			If 位置 <> New Point(-1, -1) Then Location = 位置
+			WindowState = 設定値(Of FormWindowState)("_WindowState")
+		End Set
+	End Property
+
+	Private Function 設定値(Of T)(接尾辞 As String) As T
+		Return CType(GetType(設定クラス.データクラス).GetField(Name & 接尾辞).GetValue(設定クラス.データ), T)
+	End Function
+
+	Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+		If 位置とサイズを保存するか Then
+			' A minimised form's own bounds are off screen, so its restore bounds are kept.
+			Dim 範囲 = If(WindowState = FormWindowState.Normal, Bounds, RestoreBounds)
+			GetType(設定クラス.データクラス).GetField(Name & "_Size").SetValue(設定クラス.データ, 範囲.Size)
+			GetType(設定クラス.データクラス).GetField(Name & "_Location").SetValue(設定クラス.データ, 範囲.Location)
+			GetType(設定クラス.データクラス).GetField(Name & "_WindowState").SetValue(設定クラス.データ, WindowState)
+		End If
+		MyBase.OnFormClosed(e)
+	End Sub
+
+	''' <summary>
+	''' Shows the form, restores it when minimised and brings it to the front.
+	''' </summary>
+	Public Sub 注目する()
+		Show()
+		If WindowState = FormWindowState.Minimized Then WindowState = FormWindowState.Normal
+		Activate()
+	End Sub
+
+	''' <summary>
+	''' Raised with the target that a second launch sends through WM_COPYDATA (see メインクラス).
+	''' </summary>
+	Public Event フォームを開く要求を受信した(対象 As String)
+
+	Protected Overrides Sub WndProc(ByRef m As Message)
+		If m.Msg = メインクラス.WM_COPYDATA Then
+			Dim cds = CType(Marshal.PtrToStructure(m.LParam, GetType(メインクラス.COPYDATASTRUCT)), メインクラス.COPYDATASTRUCT)
+			RaiseEvent フォームを開く要求を受信した(Marshal.PtrToStringUni(cds.lpData))
+		End If
+		MyBase.WndProc(m)
+	End Sub
+
+	''' <summary>
+	''' n logical pixels at the form's current scale; 96 dpi is 1:1.
+	''' </summary>
+	Public Function ScaleX(n As Integer) As Integer
+		Using g = CreateGraphics()
+			Return CInt(n * g.DpiX / 96)
+		End Using
+	End Function
+
+	Public Function ScaleY(n As Integer) As Integer
+		Using g = CreateGraphics()
+			Return CInt(n * g.DpiY / 96)
+		End Using
+	End Function
+
+End Class

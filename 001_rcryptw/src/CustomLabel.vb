@@ -1,0 +1,3 @@
+Public Class CustomLabel
+	Inherits Label
+End Class
