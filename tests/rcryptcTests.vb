@@ -25,7 +25,8 @@ Public Class rcryptcTests
 		File.WriteAllText(Path.Combine(作業, "d", "sub", "y.txt"), "フォルダー")
 
 		Assert.Contains("a.cpz を作成しました。", 実行する("-e", Path.Combine(作業, "a.txt"), "pw"))
-		Assert.Contains("d.cpz を作成しました。", 実行する("-e", Path.Combine(作業, "d"), "pw"))
+		' A folder typed with its trailing separator, as a shell completes it.
+		Assert.Contains("d.cpz を作成しました。", 実行する("-e", Path.Combine(作業, "d") & Path.DirectorySeparatorChar, "pw"))
 		Assert.Contains("""a (2).txt"" を作成しました。", 実行する("-d", Path.Combine(作業, "a.cpz"), "pw"))
 		Assert.Contains("""d (2)"" を作成しました。", 実行する("-d", Path.Combine(作業, "d.cpz"), "pw"))
 
