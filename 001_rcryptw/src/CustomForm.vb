@@ -18,25 +18,26 @@ Public Class CustomForm
 			_位置とサイズを保存するか = value
 			If value = False Then Return
 			' (-1, -1) means nothing is stored yet.
-			Dim サイズ As Size = 設定値(Of Size)("_Size")
-			Dim 位置 As Point = 設定値(Of Point)("_Location")
+			Dim サイズ = CType(設定欄("_Size").GetValue(設定クラス.データ), Size)
+			Dim 位置 = CType(設定欄("_Location").GetValue(設定クラス.データ), Point)
 			If サイズ <> New Size(-1, -1) Then Size = サイズ
 			If 位置 <> New Point(-1, -1) Then Location = 位置
-			WindowState = 設定値(Of FormWindowState)("_WindowState")
+			WindowState = CType(設定欄("_WindowState").GetValue(設定クラス.データ), FormWindowState)
 		End Set
 	End Property
 
-	Private Function 設定値(Of T)(接尾辞 As String) As T
-		Return CType(GetType(設定クラス.データクラス).GetField(Name & 接尾辞).GetValue(設定クラス.データ), T)
+	' The field of 設定クラス.データクラス named after this form, e.g. 作業フォーム_Size.
+	Private Function 設定欄(接尾辞 As String) As Reflection.FieldInfo
+		Return GetType(設定クラス.データクラス).GetField(Name & 接尾辞)
 	End Function
 
 	Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
 		If 位置とサイズを保存するか Then
 			' A minimised form's own bounds are off screen, so its restore bounds are kept.
 			Dim 範囲 = If(WindowState = FormWindowState.Normal, Bounds, RestoreBounds)
-			GetType(設定クラス.データクラス).GetField(Name & "_Size").SetValue(設定クラス.データ, 範囲.Size)
-			GetType(設定クラス.データクラス).GetField(Name & "_Location").SetValue(設定クラス.データ, 範囲.Location)
-			GetType(設定クラス.データクラス).GetField(Name & "_WindowState").SetValue(設定クラス.データ, WindowState)
+			設定欄("_Size").SetValue(設定クラス.データ, 範囲.Size)
+			設定欄("_Location").SetValue(設定クラス.データ, 範囲.Location)
+			設定欄("_WindowState").SetValue(設定クラス.データ, WindowState)
 		End If
 		MyBase.OnFormClosed(e)
 	End Sub

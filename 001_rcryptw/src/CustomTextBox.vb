@@ -32,9 +32,4 @@ Public Class CustomTextBox
 		End If
 	End Sub
 
-	Protected Overrides Sub OnTextChanged(e As EventArgs)
-		MyBase.OnTextChanged(e)
-		Invalidate()
-	End Sub
-
 End Class
