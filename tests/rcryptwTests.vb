@@ -136,18 +136,24 @@ Public Class rcryptwTests
 
 	<Fact>
 	Public Sub 窓の位置と大きさは次の起動で戻り対象なしでは空で開く()
+		' The distance of the right-anchored buttons from the right edge before and after the widening.
+		Dim 右余白 = Function(f As 作業フォーム) f.ClientSize.Width - 部品(Of Control)(f, "ctl実行").Right
+		Dim 前の右余白, 後の右余白 As Integer
 		起動して見る({}, Sub(f)
+						 前の右余白 = 右余白(f)
 						 f.Location = New Point(120, 80)
-						 f.Size = New Size(600, 240)
+						 f.Size = New Size(800, 240)
 					 End Sub)
 		Dim 位置 As Point, 大きさ As Size, 入力 As String = Nothing
 		起動して見る({}, Sub(f)
 						 位置 = f.Location
 						 大きさ = f.Size
+						 後の右余白 = 右余白(f)
 						 入力 = f.現在の対象
 					 End Sub)
 		Assert.Equal(New Point(120, 80), 位置)
-		Assert.Equal(New Size(600, 240), 大きさ)
+		Assert.Equal(New Size(800, 240), 大きさ)
+		Assert.Equal(前の右余白, 後の右余白)
 		Assert.Equal("", 入力)
 	End Sub
 

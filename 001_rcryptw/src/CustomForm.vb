@@ -6,9 +6,10 @@ Public Class CustomForm
 	Private _位置とサイズを保存するか As Boolean
 
 	''' <summary>
-	''' True makes the form take back the Size, Location and WindowState that 設定クラス.データ keeps
-	''' under its Name (e.g. 作業フォーム_Size) at once, and store them when it closes. The designer
-	''' sets this after Name, so the form is in place before 作業フォーム管理クラス cascades it.
+	''' True makes the form take back the Location and WindowState that 設定クラス.データ keeps under
+	''' its Name (e.g. 作業フォーム_Location) at once, the Size when it loads, and store them when it
+	''' closes. The designer sets this after Name, so the form is in place before
+	''' 作業フォーム管理クラス cascades it.
 	''' </summary>
 	Public Property 位置とサイズを保存するか As Boolean
 		Get
@@ -18,9 +19,7 @@ Public Class CustomForm
 			_位置とサイズを保存するか = value
 			If value = False Then Return
 			' (-1, -1) means nothing is stored yet.
-			Dim サイズ = CType(設定欄("_Size").GetValue(設定クラス.データ), Size)
 			Dim 位置 = CType(設定欄("_Location").GetValue(設定クラス.データ), Point)
-			If サイズ <> New Size(-1, -1) Then Size = サイズ
 			If 位置 <> New Point(-1, -1) Then Location = 位置
 			WindowState = CType(設定欄("_WindowState").GetValue(設定クラス.データ), FormWindowState)
 		End Set
@@ -30,6 +29,14 @@ Public Class CustomForm
 	Private Function 設定欄(接尾辞 As String) As Reflection.FieldInfo
 		Return GetType(設定クラス.データクラス).GetField(Name & 接尾辞)
 	End Function
+
+	' Applied inside InitializeComponent, the stored Size would become the base of the anchors under
+	' Mono and leave the anchored controls behind; here the layout has resumed.
+	Protected Overrides Sub OnLoad(e As EventArgs)
+		Dim サイズ = If(位置とサイズを保存するか, CType(設定欄("_Size").GetValue(設定クラス.データ), Size), New Size(-1, -1))
+		If サイズ <> New Size(-1, -1) Then Size = サイズ
+		MyBase.OnLoad(e)
+	End Sub
 
 	Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
 		If 位置とサイズを保存するか Then
