@@ -33,8 +33,10 @@ Public Class CustomForm
 	' Applied inside InitializeComponent, the stored Size would become the base of the anchors under
 	' Mono and leave the anchored controls behind; here the layout has resumed.
 	Protected Overrides Sub OnLoad(e As EventArgs)
-		Dim サイズ = If(位置とサイズを保存するか, CType(設定欄("_Size").GetValue(設定クラス.データ), Size), New Size(-1, -1))
-		If サイズ <> New Size(-1, -1) Then Size = サイズ
+		If 位置とサイズを保存するか Then
+			Dim サイズ = CType(設定欄("_Size").GetValue(設定クラス.データ), Size)
+			If サイズ <> New Size(-1, -1) Then Size = サイズ
+		End If
 		MyBase.OnLoad(e)
 	End Sub
 
