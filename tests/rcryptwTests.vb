@@ -172,6 +172,9 @@ Public Class rcryptwTests
 					  Assert.Equal({False, True}, {暗号化.Enabled, 復号化.Enabled})
 					  対象.Text = Path.Combine(作業, "無い")
 					  Assert.Equal({False, False}, {暗号化.Enabled, 復号化.Enabled})
+					  rcryptlib.設定クラス.データ.拡張子 = "CPZ"
+					  対象.Text = Path.Combine(作業, "a.cpz")
+					  Assert.Equal({False, True}, {暗号化.Enabled, 復号化.Enabled})
 					  設定クラス.データ.暗号化ボタンの切替区分 = 実行ボタン.切替区分型.常に有効
 					  設定クラス.データ.復号化ボタンの切替区分 = 実行ボタン.切替区分型.常に有効
 					  f.環境設定を適用する()
@@ -186,6 +189,11 @@ Public Class rcryptwTests
 		画面で実行する(Sub()
 					  Dim f = 作業フォームを開く(元)
 					  部品(Of TextBox)(f, "txtパスワード").Text = "pw"
+					  Dim 要求された = False
+					  Dim 箱 As New パスワード入力ボックス With {.Enterキーで実行するか = False}
+					  AddHandler 箱.実行が要求された, Sub() 要求された = True
+					  呼ぶ(箱, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+					  Assert.False(要求された)
 					  Dim 実行中 As Boolean
 					  Dim 結果 As String = Nothing
 					  開いた窓に応答する(Sub() 呼ぶ(部品(Of TextBox)(f, "txtパスワード"), "OnKeyDown", New KeyEventArgs(Keys.Enter)), "MessageBoxForm",

@@ -19,7 +19,9 @@ Public Class CustomPictureBox
 					g.DrawImage(beforeImage, 0, 0, afterImage.Width, afterImage.Height)
 				End Using
 			End Using
+			Dim beforeShown = Image
 			Image = afterImage
+			beforeShown?.Dispose()
 		End If
 	End Sub
 
@@ -33,6 +35,8 @@ Public Class CustomPictureBox
 			g.InterpolationMode = InterpolationMode.HighQualityBicubic
 			g.DrawImage(画像, 0, 0, afterImage.Width, afterImage.Height)
 		End Using
+		Dim beforeShown = Image
 		Image = afterImage
+		beforeShown?.Dispose()
 	End Sub
 End Class

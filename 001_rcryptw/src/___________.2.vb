@@ -15,7 +15,7 @@ Partial Public Class パスワード入力ボックス
         MyBase.OnKeyDown(e)
         ' KeyData includes modifiers, so only a bare Enter matches, not Shift+Enter or
         ' Ctrl+Enter.
-        If e.KeyData = Keys.Enter Then
+        If Enterキーで実行するか AndAlso e.KeyData = Keys.Enter Then
             ' Validated handlers run before the run request is raised.
             OnValidated(e)
             RaiseEvent 実行が要求された(Me, e)

@@ -10,14 +10,14 @@ Public Class ZipFormat
 			})
 
 	''' <summary>
-	''' Returns False only for a path that is not an existing file. A shorter file makes ReadExactly
-	''' throw EndOfStreamException.
+	''' Returns False for a path that is not an existing file, or a file shorter than the signature.
 	''' </summary>
 	Public Shared Function シグネチャは正しいか(対象 As String) As Boolean
 		If IO.File.Exists(対象) Then
 			Using f As New IO.FileStream(対象, IO.FileMode.Open, IO.FileAccess.Read)
 				' b(3) declares indices 0 to 3, which is four bytes and matches シグネチャ長.
 				Dim b(3) As Byte
+				If f.Length < シグネチャ長 Then Return False
 				f.ReadExactly(b, 0, シグネチャ長)
 				Return b.SequenceEqual(シグネチャ)
 			End Using

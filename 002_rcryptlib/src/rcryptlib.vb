@@ -217,6 +217,9 @@ Public Class 圧縮展開クラス
 				Else
 					Dim 下位名 = ze.下位名を取得する
 					Dim 現在のパス = Path.Combine(出力フォルダー名, フォルダー名, 下位名)
+					If Not (Path.GetFullPath(現在のパス) & Path.DirectorySeparatorChar).StartsWith(Path.GetFullPath(Path.Combine(出力フォルダー名, フォルダー名)) & Path.DirectorySeparatorChar) Then
+						Throw New zipファイルが仕様外の例外("zipファイル内に展開先の外を指す項目があります。")
+					End If
 					If 現在のパス.EndsWith(Path.DirectorySeparatorChar) Then
 						Directory.CreateDirectory(現在のパス)
 						Directory.SetLastWriteTime(現在のパス, ze.LastWriteTime.DateTime)
@@ -262,7 +265,7 @@ Public Class 実行クラス
 	Public Shared Function 判定する(対象 As String) As 区分型
 		If Directory.Exists(対象) Then Return 区分型.暗号化
 		If File.Exists(対象) Then
-			If Path.GetExtension(対象).TrimStart("."c).ToLower() = 設定クラス.データ.拡張子 Then
+			If Path.GetExtension(対象).TrimStart("."c).ToLower() = 設定クラス.データ.拡張子.ToLower() Then
 				Return 区分型.復号化
 			Else
 				Return 区分型.暗号化
@@ -298,11 +301,14 @@ Public Class 実行クラス
 			Case Else
 				Throw New Exception($"{対象.Quoted} は暗号化の対象ではありません。")
 		End Select
-		報告する("zip圧縮しています...", Nothing)
-		Await Task.Run(Sub() 圧縮展開クラス.圧縮する(対象, 現在のファイル名, 報告する))
-		報告する("zipファイルを暗号化しています...", Nothing)
-		Await Task.Run(Sub() 暗号復号クラス.暗号化する(現在のファイル名, 出力ファイル名, パスワード, 報告する))
-		File.Delete(現在のファイル名)
+		Try
+			報告する("zip圧縮しています...", Nothing)
+			Await Task.Run(Sub() 圧縮展開クラス.圧縮する(対象, 現在のファイル名, 報告する))
+			報告する("zipファイルを暗号化しています...", Nothing)
+			Await Task.Run(Sub() 暗号復号クラス.暗号化する(現在のファイル名, 出力ファイル名, パスワード, 報告する))
+		Finally
+			File.Delete(現在のファイル名)
+		End Try
 		報告する("圧縮と暗号化を完了しました。", Nothing)
 		Return $"{Path.GetFileName(対象).Quoted} を圧縮・暗号化して {Path.GetFileName(出力ファイル名).Quoted} を作成しました。"
 	End Function
@@ -328,11 +334,15 @@ Public Class 実行クラス
 			Case 設定クラス.作業フォルダーの場所.対象の傍ら
 				現在のファイル名 = パス.ランダムなファイル名を作る(Path.GetDirectoryName(対象), "zip")
 		End Select
-		報告する("ファイルを復号化しています...", Nothing)
-		Await Task.Run(Sub() 暗号復号クラス.復号化する(入力ファイル名, 現在のファイル名, パスワード, 報告する))
-		報告する("zipファイルを展開しています...", Nothing)
-		Dim フォルダー名 = Await Task.Run(Function() 圧縮展開クラス.展開する(現在のファイル名, 出力フォルダー名, 報告する))
-		File.Delete(現在のファイル名)
+		Dim フォルダー名 As String
+		Try
+			報告する("ファイルを復号化しています...", Nothing)
+			Await Task.Run(Sub() 暗号復号クラス.復号化する(入力ファイル名, 現在のファイル名, パスワード, 報告する))
+			報告する("zipファイルを展開しています...", Nothing)
+			フォルダー名 = Await Task.Run(Function() 圧縮展開クラス.展開する(現在のファイル名, 出力フォルダー名, 報告する))
+		Finally
+			File.Delete(現在のファイル名)
+		End Try
 		報告する("復号化と展開を完了しました。", Nothing)
 		Return $"{Path.GetFileName(入力ファイル名).Quoted} を復号化・展開して {Path.GetFileName(フォルダー名).Quoted} を作成しました。"
 	End Function
