@@ -108,7 +108,7 @@ Friend Class メインクラス
             Console.WriteLine()
             Console.WriteLine(メッセージ)
         End If
-        If 進捗率.HasValue = True Then
+        If 進捗率.HasValue Then
             ' Clamped to 0..100 and right-aligned in five columns, e.g. 7 prints "    7% 完了";
             ' returning to column 0 lets the next report overwrite it.
             Console.Write("{0,5:d0}% 完了", Math.Max(0, Math.Min(100, 進捗率.Value)))

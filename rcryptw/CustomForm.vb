@@ -17,7 +17,7 @@ Public Class CustomForm
 		End Get
 		Set(value As Boolean)
 			_位置とサイズを保存するか = value
-			If value = False Then Return
+			If Not value Then Return
 			' (-1, -1) means nothing is stored yet.
 			Dim 位置 = CType(設定欄("_Location").GetValue(設定クラス.データ), Point)
 			If 位置 <> New Point(-1, -1) Then Location = 位置

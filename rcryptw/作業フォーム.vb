@@ -12,7 +12,7 @@ Public Class 作業フォーム
         Text = $"{My.Application.Info.Title} {My.Application.Info.Version.Major}.{My.Application.Info.Version.Minor}.{My.Application.Info.Version.Build}"
         ctl実行.初期化する()
         txt対象.Text = 対象
-        If txt対象.入力されているか = True Then
+        If txt対象.入力されているか Then
             ActiveControl = txtパスワード
         End If
         Call 環境設定を適用する()

@@ -27,12 +27,11 @@ Public Class 実行コントロール
     End Sub
 
     Public Sub 実行する()
-        Const 無効 = True
-        ' Comparing with True is the same as the bare condition. Enter acts only when exactly
-        ' one button is enabled; if both or neither are enabled, nothing is raised.
-        If 無効 = (btn暗号化.Enabled AndAlso Not btn復号化.Enabled) Then
+        ' Enter acts only when exactly one button is enabled; if both or neither are enabled,
+        ' nothing is raised.
+        If btn暗号化.Enabled AndAlso Not btn復号化.Enabled Then
             ボタンがクリックされたイベントを発生させる(実行クラス.区分型.暗号化)
-        ElseIf 無効 = (Not btn暗号化.Enabled AndAlso btn復号化.Enabled) Then
+        ElseIf Not btn暗号化.Enabled AndAlso btn復号化.Enabled Then
             ボタンがクリックされたイベントを発生させる(実行クラス.区分型.復号化)
         End If
     End Sub
@@ -57,11 +56,9 @@ Public Class 実行コントロール
     End Sub
 
     Private Sub btn実行_Click(sender As Object, e As EventArgs) Handles btn暗号化.Click, btn復号化.Click
-        Const 無視 = True
-        ' Same True comparison; only the two known buttons raise the event.
-        If 無視 = (sender Is btn暗号化) Then
+        If sender Is btn暗号化 Then
             ボタンがクリックされたイベントを発生させる(rcryptlib.実行クラス.区分型.暗号化)
-        ElseIf 無視 = (sender Is btn復号化) Then
+        ElseIf sender Is btn復号化 Then
             ボタンがクリックされたイベントを発生させる(rcryptlib.実行クラス.区分型.復号化)
         End If
     End Sub

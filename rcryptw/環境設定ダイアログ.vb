@@ -26,7 +26,7 @@ Public Class 環境設定ダイアログ
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        If txt拡張子.使える文字か = False Then
+        If Not txt拡張子.使える文字か Then
             MessageBox.Show(text:="拡張子に使えない文字が含まれています。", caption:="注意", buttons:=MessageBoxButtons.OK, icon:=MessageBoxIcon.Warning)
             Exit Sub
         End If
