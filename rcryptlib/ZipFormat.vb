@@ -1,5 +1,3 @@
-Imports Microsoft.VisualBasic.CompilerServices
-
 Public Class ZipFormat
 
 	Public Const シグネチャ長 As Integer = 4
@@ -15,8 +13,7 @@ Public Class ZipFormat
 	Public Shared Function シグネチャは正しいか(対象 As String) As Boolean
 		If IO.File.Exists(対象) Then
 			Using f As New IO.FileStream(対象, IO.FileMode.Open, IO.FileAccess.Read)
-				' b(3) declares indices 0 to 3, which is four bytes and matches シグネチャ長.
-				Dim b(3) As Byte
+				Dim b(シグネチャ長 - 1) As Byte
 				If f.Length < シグネチャ長 Then Return False
 				f.ReadExactly(b, 0, シグネチャ長)
 				Return b.SequenceEqual(シグネチャ)

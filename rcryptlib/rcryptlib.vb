@@ -434,10 +434,10 @@ Public Class 暗号復号クラス
 								Do
 									' The first read asks for the signature alone: Mono's CryptoStream reads a small file to
 									' its end, padding included, in one call, which would show a wrong key as damage.
-									bytea = cs.Read(buffer, 0, If(シグネチャオフセット < 4, 4, buffer.Length))
+									bytea = cs.Read(buffer, 0, If(シグネチャオフセット < ZipFormat.シグネチャ長, ZipFormat.シグネチャ長, buffer.Length))
 									If bytea = 0 Then Exit Do
-									If シグネチャオフセット < 4 Then
-										Dim バイト数 = Math.Min(bytea, 4 - シグネチャオフセット)
+									If シグネチャオフセット < ZipFormat.シグネチャ長 Then
+										Dim バイト数 = Math.Min(bytea, ZipFormat.シグネチャ長 - シグネチャオフセット)
 										For i = 0 To バイト数 - 1
 											If buffer(i) <> ZipFormat.シグネチャ(シグネチャオフセット) Then
 												Throw New キーが違う例外("パスワードまたはシークレットソルトが違います。")
