@@ -28,8 +28,7 @@ Public Class 設定クラス
 		<OnDeserializing>
 		Private Sub データクラス_OnDeserializing(sc As StreamingContext)
 			For Each fi In GetType(データクラス).GetFields()
-				Dim val = fi.GetValue(既定のデータの控え)
-				fi.SetValue(Me, val)
+				fi.SetValue(Me, fi.GetValue(既定のデータの控え))
 			Next
 		End Sub
 	End Class
@@ -177,10 +176,10 @@ Public Class 圧縮展開クラス
 					Using fs = File.Open(現在のファイル名, FileMode.Open, FileAccess.Read)
 						Dim buff(4095) As Byte
 						Do
-							Dim bytea = fs.Read(buff, 0, buff.Length)
-							If bytea = 0 Then Exit Do
-							zes.Write(buff, 0, bytea)
-							現在のバイト数 += bytea
+							Dim 読み込んだバイト数 = fs.Read(buff, 0, buff.Length)
+							If 読み込んだバイト数 = 0 Then Exit Do
+							zes.Write(buff, 0, 読み込んだバイト数)
+							現在のバイト数 += 読み込んだバイト数
 							Do While 現在のバイト数 > 全体のバイト数 * 現在の進捗率 \ 100
 								報告する(Nothing, 現在の進捗率)
 								現在の進捗率 += 10
@@ -229,10 +228,10 @@ Public Class 圧縮展開クラス
 							Using zes = ze.Open()
 								Dim buff(4095) As Byte
 								Do
-									Dim bytea = zes.Read(buff, 0, buff.Length)
-									If bytea = 0 Then Exit Do
-									fs.Write(buff, 0, bytea)
-									現在のバイト数 += bytea
+									Dim 読み込んだバイト数 = zes.Read(buff, 0, buff.Length)
+									If 読み込んだバイト数 = 0 Then Exit Do
+									fs.Write(buff, 0, 読み込んだバイト数)
+									現在のバイト数 += 読み込んだバイト数
 									Do While 現在のバイト数 > 全体のバイト数 * 現在の進捗率 \ 100
 										報告する(Nothing, 現在の進捗率)
 										現在の進捗率 += 10
@@ -377,26 +376,26 @@ Public Class 暗号復号クラス
 			Throw New Exception($"{Path.GetFileName(入力ファイル名).Quoted} は正しいzipファイルではありません。{vbCrLf}シグネチャが不正です。")
 		End If
 		Dim key = New 鍵クラス(パスワード)
-		Using tfp = New AesCng()
-			tfp.KeySize = 鍵クラス.キー長
-			tfp.BlockSize = 鍵クラス.ブロック長
-			tfp.Key = key.共有キー
-			tfp.IV = key.初期化ベクトル
-			tfp.Mode = CipherMode.CBC
-			tfp.Padding = PaddingMode.PKCS7
+		Using aes = New AesCng()
+			aes.KeySize = 鍵クラス.キー長
+			aes.BlockSize = 鍵クラス.ブロック長
+			aes.Key = key.共有キー
+			aes.IV = key.初期化ベクトル
+			aes.Mode = CipherMode.CBC
+			aes.Padding = PaddingMode.PKCS7
 			Using fs_in = New FileStream(入力ファイル名, FileMode.Open, FileAccess.Read)
 				Using fs_out = New FileStream(出力ファイル名, FileMode.Create, FileAccess.Write)
-					Using encrypt = tfp.CreateEncryptor()
+					Using encrypt = aes.CreateEncryptor()
 						Using cs = New CryptoStream(fs_out, encrypt, CryptoStreamMode.Write)
 							Dim buffer(1023) As Byte
-							Dim bytea As Integer
+							Dim 読み込んだバイト数 As Integer
 							Dim 処理バイト数 As Long = 0
 							Dim 進捗率 As Integer = 0
 							Do
-								bytea = fs_in.Read(buffer, 0, buffer.Length)
-								If bytea = 0 Then Exit Do
-								cs.Write(buffer, 0, bytea)
-								処理バイト数 += bytea
+								読み込んだバイト数 = fs_in.Read(buffer, 0, buffer.Length)
+								If 読み込んだバイト数 = 0 Then Exit Do
+								cs.Write(buffer, 0, 読み込んだバイト数)
+								処理バイト数 += 読み込んだバイト数
 								Do While 処理バイト数 > fs_in.Length * 進捗率 \ 100
 									報告する(Nothing, 進捗率)
 									進捗率 += 10
@@ -412,32 +411,32 @@ Public Class 暗号復号クラス
 
 	Public Shared Sub 復号化する(入力ファイル名 As String, 出力ファイル名 As String, パスワード As String, 報告する As 報告するデリゲート)
 		Dim key = New 鍵クラス(パスワード)
-		Using tfp = New AesCng()
-			tfp.KeySize = 鍵クラス.キー長
-			tfp.BlockSize = 鍵クラス.ブロック長
-			tfp.Key = key.共有キー
-			tfp.IV = key.初期化ベクトル
-			tfp.Mode = CipherMode.CBC
-			tfp.Padding = PaddingMode.PKCS7
+		Using aes = New AesCng()
+			aes.KeySize = 鍵クラス.キー長
+			aes.BlockSize = 鍵クラス.ブロック長
+			aes.Key = key.共有キー
+			aes.IV = key.初期化ベクトル
+			aes.Mode = CipherMode.CBC
+			aes.Padding = PaddingMode.PKCS7
 			Using fs_in = New FileStream(入力ファイル名, FileMode.Open, FileAccess.Read)
 				Using fs_out = New FileStream(出力ファイル名, FileMode.Create, FileAccess.Write)
-					Using decrypt = tfp.CreateDecryptor()
+					Using decrypt = aes.CreateDecryptor()
 						' Not disposed: under Mono, disposing a read stream that stopped early decrypts the held-back
 						' block and throws, which would hide the exceptions below. fs_in and decrypt have their Using.
 						Dim cs = New CryptoStream(fs_in, decrypt, CryptoStreamMode.Read)
 							Try
 								Dim buffer(1023) As Byte
-								Dim bytea As Integer
+								Dim 読み込んだバイト数 As Integer
 								Dim 処理バイト数 As Long = 0
 								Dim 進捗率 As Integer = 0
 								Dim シグネチャオフセット = 0
 								Do
 									' The first read asks for the signature alone: Mono's CryptoStream reads a small file to
 									' its end, padding included, in one call, which would show a wrong key as damage.
-									bytea = cs.Read(buffer, 0, If(シグネチャオフセット < ZipFormat.シグネチャ長, ZipFormat.シグネチャ長, buffer.Length))
-									If bytea = 0 Then Exit Do
+									読み込んだバイト数 = cs.Read(buffer, 0, If(シグネチャオフセット < ZipFormat.シグネチャ長, ZipFormat.シグネチャ長, buffer.Length))
+									If 読み込んだバイト数 = 0 Then Exit Do
 									If シグネチャオフセット < ZipFormat.シグネチャ長 Then
-										Dim バイト数 = Math.Min(bytea, ZipFormat.シグネチャ長 - シグネチャオフセット)
+										Dim バイト数 = Math.Min(読み込んだバイト数, ZipFormat.シグネチャ長 - シグネチャオフセット)
 										For i = 0 To バイト数 - 1
 											If buffer(i) <> ZipFormat.シグネチャ(シグネチャオフセット) Then
 												Throw New キーが違う例外("パスワードまたはシークレットソルトが違います。")
@@ -445,8 +444,8 @@ Public Class 暗号復号クラス
 											シグネチャオフセット += 1
 										Next
 									End If
-									fs_out.Write(buffer, 0, bytea)
-									処理バイト数 += bytea
+									fs_out.Write(buffer, 0, 読み込んだバイト数)
+									処理バイト数 += 読み込んだバイト数
 									Do While 処理バイト数 > fs_in.Length * 進捗率 \ 100
 										報告する(Nothing, 進捗率)
 										進捗率 += 10
@@ -484,9 +483,8 @@ Public Class 鍵クラス
 	End Property
 
 	Public Sub New(パスワード As String)
-		Dim b64_secret_salt = 設定クラス.データ.シークレットソルト
-		Dim utf8_secret_salt = Encoding.UTF8.GetBytes(b64_secret_salt)
-		Dim key = New Security.Cryptography.Rfc2898DeriveBytes(パスワード, utf8_secret_salt, ストレッチングの回数, HashAlgorithmName.SHA256)
+		Dim utf8_secret_salt = Encoding.UTF8.GetBytes(設定クラス.データ.シークレットソルト)
+		Dim key = New Rfc2898DeriveBytes(パスワード, utf8_secret_salt, ストレッチングの回数, HashAlgorithmName.SHA256)
 		_共有キー = key.GetBytes(キー長 \ 8)
 		_初期化ベクトル = key.GetBytes(ブロック長 \ 8)
 	End Sub

@@ -29,8 +29,7 @@ Public Class 設定クラス
             ' The serializer runs no constructor or field initializers. Copying the defaults first
             ' means elements missing from the file keep their default values.
             For Each fi In GetType(設定クラス.データクラス).GetFields()
-                Dim vl = fi.GetValue(設定クラス.既定のデータの控え)
-                fi.SetValue(Me, vl)
+                fi.SetValue(Me, fi.GetValue(設定クラス.既定のデータの控え))
             Next
         End Sub
     End Class
@@ -65,11 +64,11 @@ Public Class 設定クラス
             ' XML reading turns line breaks into LF. This restores CRLF in string fields without
             ' doubling an existing CR, e.g. "a\nb" becomes "a\r\nb".
             Dim n As New Text.RegularExpressions.Regex("(?<!\r)\n")
-            For Each fi1 In GetType(データクラス).GetFields()
-                If fi1.FieldType Is GetType(String) Then
-                    Dim s = CType(fi1.GetValue(データの控え), String)
+            For Each fi In GetType(データクラス).GetFields()
+                If fi.FieldType Is GetType(String) Then
+                    Dim s = CType(fi.GetValue(データの控え), String)
                     s = n.Replace(s, vbCrLf)
-                    fi1.SetValue(データの控え, s)
+                    fi.SetValue(データの控え, s)
                 End If
             Next
 
