@@ -31,7 +31,7 @@ Friend Class メインクラス
                 設定クラス.ロードする()
         End Select
 
-        Dim 処理 As String
+        Dim 完了メッセージ As String
         Select Case マーク
             Case "-e", "-d", "-a"
                 ' Recomputed because the variable from the first Select is scoped to its Case
@@ -65,15 +65,15 @@ Friend Class メインクラス
                     ' removed after a failure too.
                     LocalTemp.作成する()
                     Console.CursorVisible = False
-                    処理 = Nothing
+                    完了メッセージ = Nothing
                     Select Case 実行
                         Case 実行クラス.区分型.暗号化
-                            処理 = 実行クラス.圧縮して暗号化する(対象, パスワード, AddressOf 報告する).Result
+                            完了メッセージ = 実行クラス.圧縮して暗号化する(対象, パスワード, AddressOf 報告する).Result
                         Case 実行クラス.区分型.復号化
-                            処理 = 実行クラス.復号化して展開する(対象, パスワード, AddressOf 報告する).Result
+                            完了メッセージ = 実行クラス.復号化して展開する(対象, パスワード, AddressOf 報告する).Result
                     End Select
                     Console.WriteLine()
-                    Console.WriteLine(処理)
+                    Console.WriteLine(完了メッセージ)
                 Catch ex As Exception
                     If ex.InnerException Is Nothing Then
                         Console.WriteLine(ex.Message)

@@ -63,11 +63,11 @@ Public Class 設定クラス
 
             ' XML reading turns line breaks into LF. This restores CRLF in string fields without
             ' doubling an existing CR, e.g. "a\nb" becomes "a\r\nb".
-            Dim n As New Text.RegularExpressions.Regex("(?<!\r)\n")
+            Dim re As New Text.RegularExpressions.Regex("(?<!\r)\n")
             For Each fi In GetType(データクラス).GetFields()
                 If fi.FieldType Is GetType(String) Then
                     Dim s = CType(fi.GetValue(データの控え), String)
-                    s = n.Replace(s, vbCrLf)
+                    s = re.Replace(s, vbCrLf)
                     fi.SetValue(データの控え, s)
                 End If
             Next

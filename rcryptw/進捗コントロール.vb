@@ -30,7 +30,7 @@ Public Class 進捗コントロール
                         バー.現在の値 = 100
                     Case 0 To 100
                         バー.Style = ProgressBarStyle.Continuous
-                        バー.現在の値 = CType(進捗率, Integer)
+                        バー.現在の値 = 進捗率.Value
                 End Select
             End If
         End If
