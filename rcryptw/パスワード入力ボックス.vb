@@ -22,8 +22,4 @@ Partial Public Class パスワード入力ボックス
         End If
     End Sub
 
-    Protected Overrides Sub OnValidated(e As EventArgs)
-        MyBase.OnValidated(e)
-    End Sub
-
 End Class
